@@ -93,6 +93,7 @@ Public Class Form1
             Button1.BackColor = System.Drawing.Color.Red
             ' This shows the result window while WL still reads "lost!".
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn1clicked = False Then
             'CHANGE button color to lime green, bcount +1
             Button1.BackColor = System.Drawing.Color.LimeGreen
@@ -110,6 +111,7 @@ Public Class Form1
         If GObutton = 2 Then
             Button2.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn2clicked = False Then
             Button2.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -124,6 +126,7 @@ Public Class Form1
         If GObutton = 3 Then
             Button3.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn3clicked = False Then
             Button3.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -138,6 +141,7 @@ Public Class Form1
         If GObutton = 4 Then
             Button4.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn4clicked = False Then
             Button4.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -152,6 +156,7 @@ Public Class Form1
         If GObutton = 5 Then
             Button5.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn5clicked = False Then
             Button5.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -166,6 +171,7 @@ Public Class Form1
         If GObutton = 6 Then
             Button6.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn6clicked = False Then
             Button6.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -180,6 +186,7 @@ Public Class Form1
         If GObutton = 7 Then
             Button7.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn7clicked = False Then
             Button7.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -194,6 +201,7 @@ Public Class Form1
         If GObutton = 8 Then
             Button8.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn8clicked = False Then
             Button8.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -208,6 +216,7 @@ Public Class Form1
         If GObutton = 9 Then
             Button9.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn9clicked = False Then
             Button9.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -222,6 +231,7 @@ Public Class Form1
         If GObutton = 10 Then
             Button10.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn10clicked = False Then
             Button10.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -236,6 +246,7 @@ Public Class Form1
         If GObutton = 11 Then
             Button11.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn11clicked = False Then
             Button11.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -250,6 +261,7 @@ Public Class Form1
         If GObutton = 12 Then
             Button12.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn12clicked = False Then
             Button12.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -264,6 +276,7 @@ Public Class Form1
         If GObutton = 13 Then
             Button13.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn13clicked = False Then
             Button13.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -278,6 +291,7 @@ Public Class Form1
         If GObutton = 14 Then
             Button14.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn14clicked = False Then
             Button14.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -292,6 +306,7 @@ Public Class Form1
         If GObutton = 15 Then
             Button15.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn15clicked = False Then
             Button15.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -306,6 +321,7 @@ Public Class Form1
         If GObutton = 16 Then
             Button16.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn16clicked = False Then
             Button16.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -320,6 +336,7 @@ Public Class Form1
         If GObutton = 17 Then
             Button17.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn17clicked = False Then
             Button17.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -334,6 +351,7 @@ Public Class Form1
         If GObutton = 18 Then
             Button18.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn18clicked = False Then
             Button18.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -348,6 +366,7 @@ Public Class Form1
         If GObutton = 19 Then
             Button19.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn19clicked = False Then
             Button19.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1
@@ -362,6 +381,7 @@ Public Class Form1
         If GObutton = 20 Then
             Button20.BackColor = System.Drawing.Color.Red
             Form2.Show()
+            Timer1.Enabled = False
         ElseIf btn20clicked = False Then
             Button20.BackColor = System.Drawing.Color.LimeGreen
             btnCount += 1

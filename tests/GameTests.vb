@@ -68,6 +68,13 @@ Public Class GameTests
         Assert.True(ResultShown())
         Assert.Equal("You lost!", Elimination.My.MyProject.Forms.Form2.Label1.Text)
         Assert.Equal("lost!", game.WL)
+
+        ' Clearing the other tiles after a loss doesn't turn it into a win.
+        For Each n In SafeTiles()
+            Tile(n).PerformClick()
+        Next
+        PumpUntil(Function() game.WL <> "lost!", 0.3)
+        Assert.Equal("lost!", game.WL)
     End Sub
 
     <Fact>
